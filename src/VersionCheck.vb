@@ -6,7 +6,7 @@ Module VersionCheck
 
     Function VerCheck() As Boolean
         ' This call sits outside the Try, so it throws when no Inventor session is running.
-        Dim oAppI As Inventor.Application = System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
+        Dim oAppI As Inventor.Application = Marshal.GetActiveObject("Inventor.Application")
 
         Dim verCurr As Boolean = False
 

@@ -16,7 +16,7 @@ Partial Public Class StandardAddInServer
 	
 	Private WithEvents m_appEvents As ApplicationEvents
 	
-	Const strAddInGuid As String = "51f2c9e-3798-447e-9d62-ac6c5a78b637"
+	Const strAddInGuid As String = "551f2c9e-3798-447e-9d62-ac6c5a78b637"
    
     Dim mIptButtonDef As Inventor.ButtonDefinition
 	
