@@ -248,9 +248,9 @@ Public Class Document
 
     Public Sub Save()
         Events.RaiseOnSaveDocument(Me, EventTimingEnum.kBefore)
-        Dim lines As New List(Of String) From {"LengthUnits=" & UnitsOfMeasure.GetStringFromType(UnitsOfMeasure.LengthUnits)}
         Dim sheetMetal = TryCast(ComponentDefinition, SheetMetalComponentDefinition)
-        lines.Insert(0, "Type=" & If(sheetMetal Is Nothing, "Part", "SheetMetal"))
+        Dim lines As New List(Of String) From {"Type=" & If(sheetMetal Is Nothing, "Part", "SheetMetal"),
+                                               "LengthUnits=" & UnitsOfMeasure.GetStringFromType(UnitsOfMeasure.LengthUnits)}
         If sheetMetal IsNot Nothing AndAlso sheetMetal.HasFlatPattern Then
             lines.Add("FlatPatternLength=" & sheetMetal.FlatPattern.Length.ToString(CultureInfo.InvariantCulture))
             lines.Add("FlatPatternWidth=" & sheetMetal.FlatPattern.Width.ToString(CultureInfo.InvariantCulture))
