@@ -94,6 +94,8 @@ Public Class Form1
 
         Catch ex As Exception
 
+            MsgBox("Could not set the parameters: " & ex.Message)
+
         End Try
 
     End Sub

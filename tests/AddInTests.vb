@@ -139,13 +139,16 @@ Public Class AddInTests
     End Sub
 
     <Fact>
-    Public Sub Unload_DisablesTheCommand()
-        LoadSheetMetal("in")
+    Public Sub Unload_DisablesTheCommandAndStopsWritingOnSave()
+        AutoSave = "True"
+        Dim document = LoadSheetMetal("in")
         AddIn.Deactivate()
         Global.drareLia.drareLia.StandardAddInServer.m_MyForm = Nothing
 
         Assert.False(Command().Enabled)
         Assert.Null(RunCommand())
+        document.Save()
+        Assert.DoesNotContain(File.ReadAllLines(PartFile), Function(l) l.StartsWith("UserParameter"))
     End Sub
 
     <Fact>

@@ -59,10 +59,11 @@ Partial Public Class StandardAddInServer
 			'Note:	Do not call Marshal.ReleaseComObject() to release objects you do not own
 			'		such as the Inventor application object!
 			m_inventorApplication = Nothing
-			' Releasing the event source and then setting it to Nothing detaches the WithEvents
-			' handler before Inventor unloads the add-in.
-			System.Runtime.InteropServices.Marshal.ReleaseComObject(m_appEvents)
+			' Setting the event source to Nothing detaches the WithEvents handler, so that is done
+			' before its wrapper is released.
+			Dim appEvents As ApplicationEvents = m_appEvents
 			m_appEvents = Nothing
+			System.Runtime.InteropServices.Marshal.ReleaseComObject(appEvents)
 			
 			' Forces the remaining COM wrappers to be finalized now, rather than after Inventor
 			' has shut down.
