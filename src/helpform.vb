@@ -24,38 +24,38 @@ Public Class helpform
             ' message.
             oApp = Marshal.GetActiveObject("Inventor.Application")
 
-            TextBox1.Text = TextBox1.Text.ToString & "Platform Information"
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Windows OS:" & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & My.Computer.Info.OSVersion
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Full Name:" & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & My.Computer.Info.OSFullName
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Culture Name:" & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & "Platform Information"
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Windows OS:" & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & My.Computer.Info.OSVersion
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Full Name:" & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & My.Computer.Info.OSFullName
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Culture Name:" & vbTab & vbTab & vbTab
             ' This trailing vbCrLf plus the next section's leading NewLine leaves one blank line
             ' between sections.
-            TextBox1.Text = TextBox1.Text.ToString & My.Computer.Info.InstalledUICulture.TextInfo.CultureName.ToString & vbCrLf
+            TextBox1.Text = TextBox1.Text & My.Computer.Info.InstalledUICulture.TextInfo.CultureName & vbCrLf
 
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Application Information"
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Title:" & vbTab & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & My.Application.Info.Title.ToString
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Description:" & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & My.Application.Info.Description.ToString
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Version:" & vbTab & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & My.Application.Info.Version.ToString + vbCrLf
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Application Information"
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Title:" & vbTab & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & My.Application.Info.Title
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Description:" & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & My.Application.Info.Description
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Version:" & vbTab & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & My.Application.Info.Version.ToString + vbCrLf
 
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Base Software Information"
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Product: " & vbTab & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & oApp.SoftwareVersion.ProductName.ToString
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Version:" & vbTab & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & oApp.SoftwareVersion.DisplayName
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Service Pack:" & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & oApp.SoftwareVersion.ServicePack.ToString
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Base Software Information"
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Product: " & vbTab & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & oApp.SoftwareVersion.ProductName.ToString
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Version:" & vbTab & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & oApp.SoftwareVersion.DisplayName
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Service Pack:" & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & oApp.SoftwareVersion.ServicePack.ToString
 
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Language version:" & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & oApp.LanguageName.ToString + ", " + oApp.LanguageCode.ToString
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Locale:" & vbTab & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & oApp.Locale.ToString
-            TextBox1.Text = TextBox1.Text.ToString & System.Environment.NewLine & "Is 64 bit:" & vbTab & vbTab & vbTab & vbTab
-            TextBox1.Text = TextBox1.Text.ToString & oApp.SoftwareVersion.Is64BitVersion.ToString + vbCrLf
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Language version:" & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & oApp.LanguageName.ToString + ", " + oApp.LanguageCode.ToString
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Locale:" & vbTab & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & oApp.Locale.ToString
+            TextBox1.Text = TextBox1.Text & System.Environment.NewLine & "Is 64 bit:" & vbTab & vbTab & vbTab & vbTab
+            TextBox1.Text = TextBox1.Text & oApp.SoftwareVersion.Is64BitVersion.ToString + vbCrLf
 
             ' These run in Load, before the form is shown, so the Copy button gets first focus and
             ' the read-only box comes last. They are set only on success; on failure the
@@ -69,7 +69,7 @@ Public Class helpform
         Catch ex As Exception
             ' A failure partway through keeps the lines already written and appends this message
             ' directly after them, without a line break.
-            TextBox1.Text = TextBox1.Text.ToString & "Could not get the information from Computer, Application and CAD Software."
+            TextBox1.Text = TextBox1.Text & "Could not get the information from Computer, Application and CAD Software."
         End Try
     End Sub
 
