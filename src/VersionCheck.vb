@@ -11,11 +11,8 @@ Module VersionCheck
         Dim verCurr As Boolean = False
 
         Try
-            Dim SoftVer1 As String
-            SoftVer1 = oAppI.SoftwareVersion.Major
-
             Dim MajorVer As Integer
-            MajorVer = Convert.ToInt32(SoftVer1)
+            MajorVer = oAppI.SoftwareVersion.Major
 
             Dim AppVer, AppVers As String
             AppVer = My.Application.Info.Version.ToString
