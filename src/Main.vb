@@ -39,7 +39,7 @@ Module Main
             End If
         Catch ex As Exception
             ' Only failures in the outer lookup fall back to the default.
-            keyvalue = strDefaultKeyValue
+            keyValue = strDefaultKeyValue
         End Try
 
         Return keyValue
